@@ -98,7 +98,7 @@ Module Mod_ImageMagick
             ' Assigning a Double to an Integer rounds. For example, 1920 * 30 / 100 gives 576.
             Dim new_largeur As Integer = desktopW * My.Settings.Image_size_pile / 100
             Dim new_hauteur As Integer = desktopH * My.Settings.Image_size_pile / 100
-            image_convert("""" & path_source & """ -resize " & new_largeur & "x" & new_hauteur & " """ & path_destination)
+            image_convert("""" & path_source & """ -resize " & new_largeur & "x" & new_hauteur & " """ & path_destination & """")
         Catch ex As Exception
 
         End Try
@@ -112,7 +112,7 @@ Module Mod_ImageMagick
             ' inside that box.
             Dim new_largeur As Integer = desktopW / ((desktopW / desktopH) * 2)
             Dim new_hauteur As Integer = desktopH / ((desktopW / desktopH) * 2)
-            image_convert("""" & path_source & """ -resize " & new_largeur & "x" & new_hauteur & " """ & path_destination)
+            image_convert("""" & path_source & """ -resize " & new_largeur & "x" & new_hauteur & " """ & path_destination & """")
         Catch ex As Exception
 
         End Try
@@ -237,7 +237,7 @@ Module Mod_ImageMagick
             If My.Settings.b_Center_Position = True Then
                 ' With gravity center, the photo lands in the middle of the resized background,
                 ' whatever its overflow.
-                image_composite("-gravity center """ & Source_path & """ """ & Source_path_border & """ """ & Destination_path)
+                image_composite("-gravity center """ & Source_path & """ """ & Source_path_border & """ """ & Destination_path & """")
             Else
                 ' A 150 px margin is kept only when the room left still exceeds it; otherwise the
                 ' photo may touch the edges. For 1920 wide and a 540 px photo, X falls in 150 to
@@ -256,7 +256,7 @@ Module Mod_ImageMagick
                 End If
                 ' The arguments are, in order, the overlay, the background and the output. The
                 ' +X+Y offsets are measured from the background's top-left corner.
-                image_composite("-geometry " & Coordonee_x & Coordonee_y & " """ & Source_path & """ """ & Source_path_border & """ """ & Destination_path)
+                image_composite("-geometry " & Coordonee_x & Coordonee_y & " """ & Source_path & """ """ & Source_path_border & """ """ & Destination_path & """")
             End If
         End If
     End Sub
@@ -444,7 +444,7 @@ Module Mod_ImageMagick
                 nb_pile = nb_pile + 1
                 Nom_pile = ""
             End If
-            image_composite("-geometry " & Coordonee_x & Coordonee_y & " """ & Source_path & """ """ & Image_Fond & """ """ & Destination_path)
+            image_composite("-geometry " & Coordonee_x & Coordonee_y & " """ & Source_path & """ """ & Image_Fond & """ """ & Destination_path & """")
         Catch ex As Exception
 
         End Try
@@ -452,7 +452,7 @@ Module Mod_ImageMagick
 
     Public Sub Masque_Noir(ByVal W As String, ByVal H As String)
         ' The mask is a gray-to-black vertical gradient the size of the screen.
-        image_convert("-size " & W & "x" & H & " gradient:gray80-black """ & My.Settings.Repertoire_Utilisateur & "MASK_noir.jpg")
+        image_convert("-size " & W & "x" & H & " gradient:gray80-black """ & My.Settings.Repertoire_Utilisateur_Temp & "MASK_noir.jpg""")
     End Sub
 
     Public Sub Negatif(ByVal Source_path As String, ByVal Destination_path As String)

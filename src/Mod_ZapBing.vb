@@ -928,6 +928,11 @@ Module Mod_ZapBing
             Good_DIR = ipath
         End If
     End Function
+    'Retourne le répertoire terminant par le séparateur du système (vide reste vide)
+    Public Function Good_DIR_Systeme(ByVal ipath As String) As String
+        If ipath = "" OrElse ipath.EndsWith(System.IO.Path.DirectorySeparatorChar) Then Return ipath
+        Return ipath & System.IO.Path.DirectorySeparatorChar
+    End Function
     ''' <summary>
     ''' Resets the default folders. AllUsersApplicationData ends in the version folder, so splitting
     ''' on the version string and keeping the first part gives the product folder above it; Pictures
