@@ -3,7 +3,7 @@ Public Class Form3
 
     Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         With My.Settings
-            .Repertoire_application = AppDomain.CurrentDomain.BaseDirectory
+            .Repertoire_application = Good_DIR_Systeme(Application.StartupPath)
             .Repertoire_Utilisateur_Temp = System.IO.Path.GetTempPath()
             'Mono enregistre vide une chaîne jamais modifiée : la bordure redevient aléatoire
             If .color_border = "" Then .color_border = "Random"

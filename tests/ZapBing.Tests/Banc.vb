@@ -27,7 +27,7 @@ Public MustInherit Class Banc
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Control Panel\Desktop").Close()
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run").Close()
         With Reglages
-            .Repertoire_application = AppDomain.CurrentDomain.BaseDirectory
+            .Repertoire_application = Good_DIR_Systeme(AppDomain.CurrentDomain.BaseDirectory)
             .Repertoire_Utilisateur_Temp = Dossier("Temp")
             .Repertoire_ALLUSERDATA = Dossier("Data")
             .Repertorie_Bing = Dossier("Bing")
@@ -65,8 +65,10 @@ Public MustInherit Class Banc
         Return fichier
     End Function
 
-    Protected Function Fond_Ecran() As Bitmap
-        Return New Bitmap(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(Reglages.Repertoire_Utilisateur_Temp & "WallPaper.bmp")))
+    Protected Function Fond_Ecran(Optional ByVal nom As String = "WallPaper.bmp") As Bitmap
+        Using image As Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(Reglages.Repertoire_Utilisateur_Temp & nom)))
+            Return New Bitmap(image)
+        End Using
     End Function
 
     'Nombre de pixels proches d'une couleur (écart de 40 par canal, pour le JPEG)
@@ -83,7 +85,7 @@ Public MustInherit Class Banc
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
-            System.IO.Directory.Delete(Racine, True)
+            If Environ("GARDER") = "" Then System.IO.Directory.Delete(Racine, True)
         Catch ex As Exception
         End Try
     End Sub
