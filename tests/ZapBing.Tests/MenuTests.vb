@@ -1,4 +1,4 @@
-'Menu de la zone de notification (Form3), par les clics de ses éléments
+'Zone de notification (Form3) : les clics du menu et la minuterie
 Public Class MenuTests
     Inherits Banc
 
@@ -32,5 +32,34 @@ Public Class MenuTests
         Assert.Equal("Réglage du programme...", Tray.OuvrirToolStripMenuItem.Text)
         Assert.Equal("Centrer +", Tray.CentrerMagickToolStripMenuItem.Text)
         Assert.Equal({Tray.FrenchToolStripMenuItem}, Coches(Tray.LangueToolStripMenuItem))
+    End Sub
+
+    <Fact>
+    Public Sub La_minuterie_change_le_fond_sauf_pendant_un_changement()
+        Dim bmp As String = Reglages.Repertoire_Utilisateur_Temp & "WallPaper.bmp"
+        Photo(Reglages.Repertorie_Bing & "vert.jpg", 320, 240, Color.Lime)
+        Sauvegarder_Bing(Reglages.Repertorie_Bing)
+        Reglages.b_Wallpaper = True
+        Tray.Timer_Wallpaper.Interval = 50
+        Tray.Timer_Wallpaper.Enabled = True
+        Try
+            b_change_en_cours = True
+            Attendre(bmp, 1)
+            Assert.False(System.IO.File.Exists(bmp))
+            b_change_en_cours = False
+            Attendre(bmp, 20)
+            Assert.True(System.IO.File.Exists(bmp))
+        Finally
+            Tray.Timer_Wallpaper.Enabled = False
+            b_change_en_cours = False
+        End Try
+    End Sub
+
+    Private Shared Sub Attendre(ByVal fichier As String, ByVal secondes As Integer)
+        Dim fin As Date = Now.AddSeconds(secondes)
+        Do While Not System.IO.File.Exists(fichier) And Now < fin
+            Application.DoEvents()
+            System.Threading.Thread.Sleep(20)
+        Loop
     End Sub
 End Class
