@@ -14,13 +14,13 @@ Public Class Form3
             Fich_ZapBing_Random_XML = .Repertoire_ALLUSERDATA & "ZapBing_Random.xml"
             If System.IO.File.Exists(Fich_ZapBing_Pictures_XML) Then
                 Charger_Bing()
+                ntInc.Text = "ZapBing [" + CStr(Nb_ZapBing_Pictures) + "]"
             Else
                 Sauvegarder_Bing(.Repertorie_Bing)
             End If
             charger_Fond()
             Change_Trad_Lang()
             Cocher_Mode()
-            ntInc.Text = "ZapBing [" + CStr(Nb_ZapBing_Pictures) + "]"
         End With
         Icone_Etat()
         ntInc.Visible = True
