@@ -85,7 +85,7 @@ Public MustInherit Class Banc
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
-            If Environ("GARDER") = "" Then System.IO.Directory.Delete(Racine, True)
+            System.IO.Directory.Delete(Racine, True)
         Catch ex As Exception
         End Try
     End Sub
