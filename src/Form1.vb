@@ -74,7 +74,8 @@ Public Class Form1
     End Sub
 
     Private Sub NUD_Taille_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Taille.ValueChanged
-        My.Settings.Image_size_pile = CInt(NUD_Taille.Value)
+        'Pas pendant InitializeComponent, avant que Form1_Load ne lise le paramètre
+        If Form1_open Then My.Settings.Image_size_pile = CInt(NUD_Taille.Value)
     End Sub
 
     Private Sub CB_Couleur_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Couleur.SelectedIndexChanged

@@ -23,6 +23,7 @@ Public Class Form1Tests
             Assert.Equal(1, index_Fond)
             f.CB_Random_wallpaper.Checked = True
             f.CB_Wallpaper_fix.Checked = True
+            f.NUD_Taille.Value = 55
             f.Btn_Choisir.PerformClick()
             Assert.False(Reglages.b_Random)
             Assert.Equal(Reglages.Repertorie_Bing & "b.jpg", Reglages.Image_Bing)
@@ -34,6 +35,14 @@ Public Class Form1Tests
             f.Close()
         End Try
         Assert.False(Form1_open)
+        'Rouvrir la fenêtre ne change aucun réglage qu'elle montre
+        f = Reglage()
+        f.Close()
+        Assert.Equal(55D, f.NUD_Taille.Value)
+        Assert.Equal(55, Reglages.Image_size_pile)
+        Assert.Equal("Red3", Reglages.color_border)
+        Assert.Equal(10, Reglages.size_border)
+        Assert.True(Reglages.b_Random_wallpaper)
     End Sub
 
     <Fact>
