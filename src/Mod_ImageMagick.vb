@@ -132,6 +132,8 @@ Module Mod_ImageMagick
             ' The image is stretched to exactly W x H with no regard for its aspect ratio; callers
             ' pass the proportional size.
             dessin.DrawImage(ImageSource, 0, 0, largeur, hauteur)
+            dessin.Dispose()
+            ImageSource.Dispose()
 
             Form6.PictureBox2.Left = 5
             Form6.PictureBox2.Top = 5
@@ -178,6 +180,7 @@ Module Mod_ImageMagick
             Dim image_photo As Image = Image.FromFile(Image_Fond)
             height_old = image_photo.Height
             width_old = image_photo.Width
+            image_photo.Dispose()
             ' The result covers the screen in both directions unless the picture is portrait; a
             ' portrait picture only matches the screen height. For a 1920x1080 screen, 4000x2000
             ' (ratio 2 > 1.78) becomes 2160x1080 and 1600x1200 becomes 1920x1440.

@@ -525,7 +525,7 @@ Module Mod_ZapBing
                         My.Settings.Fich_Fond_JPG = s_Bing
                     End If
                 Else
-                    My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                    My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                     If Not System.IO.File.Exists(My.Settings.Fich_Fond_JPG) Then
                         My.Settings.Fich_Fond_JPG = My.Settings.Repertoire_Utilisateur_Temp + "MASK_noir.jpg"
                         If Not System.IO.File.Exists(My.Settings.Fich_Fond_JPG) Then Masque_Noir(desktopW, desktopH)
@@ -570,17 +570,17 @@ Module Mod_ZapBing
         If My.Settings.b_Random_wallpaper Then
             ' Fond aléatoire
             If NB_Fond > 0 Then
-                My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                 If Reset_pile Then
                     Reset_pile = False
                     If My.Settings.b_Wallpaper_fix Then
                         My.Settings.Fich_Fond_JPG = Fond(index_Fond)
                     Else
-                        My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                        My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                     End If
                     Choix_fond_ecran_seul(s_bing, My.Settings.Fich_Fond_JPG, s_JPG)
                 Else
-                    My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                    My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                 End If
             Else
                 If Reset_pile Then
@@ -630,7 +630,7 @@ Module Mod_ZapBing
         If My.Settings.b_Random_wallpaper Then
             ' Fond aléatoire
             If NB_Fond > 0 Then
-                My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                 ' Reset_pile is cleared here, so only the first call after a reset redraws the
                 ' plain background.
                 If Reset_pile Then
@@ -638,11 +638,11 @@ Module Mod_ZapBing
                     If My.Settings.b_Wallpaper_fix Then
                         My.Settings.Fich_Fond_JPG = Fond(index_Fond)
                     Else
-                        My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                        My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                     End If
                     Choix_fond_ecran_seul(s_bing, My.Settings.Fich_Fond_JPG, s_JPG)
                 Else
-                    My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond))
+                    My.Settings.Fich_Fond_JPG = Fond(rnd.Next(1, NB_Fond + 1))
                 End If
             Else
                 If Reset_pile Then
@@ -774,6 +774,7 @@ Module Mod_ZapBing
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\\Desktop", True)
             key.SetValue("WallpaperStyle", "1")
             key.SetValue("TileWallpaper", "0")
+            key.Close()
             Dim FromImage As System.Drawing.Image
             ' Image.FromFile keeps the file locked until Dispose. Disposing right after the BMP
             ' copy lets the next change overwrite WallPaper.jpg.
@@ -843,6 +844,8 @@ Module Mod_ZapBing
             Dim bmp2 As New Bitmap(NewW, NewH)
             Dim gr As Graphics = Graphics.FromImage(bmp2)
             gr.DrawImage(bmp1, 0, 0, NewW, NewH)
+            gr.Dispose()
+            bmp1.Dispose()
             With (Form6.PictureBox2)
                 .Left = 5
                 .Top = 5
@@ -887,6 +890,7 @@ Module Mod_ZapBing
             Else
                 key.DeleteValue(Application.ProductName)
             End If
+            key.Close()
         Catch ex As Exception
         End Try
     End Sub
