@@ -771,7 +771,7 @@ Module Mod_ZapBing
         Try
             If Form3.Timer_Wallpaper.Enabled Then Form3.ntInc.Icon = My.Resources.ZapBing_Orange
             Fich_WallPaper_Fond = My.Settings.Repertoire_Utilisateur_Temp + "WallPaper.jpg"
-            key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\\Desktop", True)
+            key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
             key.SetValue("WallpaperStyle", "1")
             key.SetValue("TileWallpaper", "0")
             key.Close()
