@@ -809,24 +809,24 @@ Module Mod_ZapBing
             Form6.PictureBox1.Image = System.Drawing.Image.FromFile(FichierSource)
             Dim ScreenRatio As Double = Screen.PrimaryScreen.Bounds.Width / Screen.PrimaryScreen.Bounds.Height
             Dim PictureBoxRatio As Double = Form6.PictureBox1.Width / Form6.PictureBox1.Height
-            Dim desktopW, desktopH As Integer
-            desktopW = Form6.PictureBox1.Width
-            desktopH = Form6.PictureBox1.Height
+            Dim ImageW, ImageH As Integer
+            ImageW = Form6.PictureBox1.Width
+            ImageH = Form6.PictureBox1.Height
             Dim NewW, NewH As Integer
             Select Case My.Settings.Choix_wallpaper
                 ' Mode 4 keeps the picture at its own pixel size.
                 Case 4 'Taille réelle 
-                    NewH = desktopH
-                    NewW = desktopW
+                    NewH = ImageH
+                    NewW = ImageW
                 ' Mode 5 fits the longer side of the picture to the screen. Example: a 1000x2000
                 ' picture on a 1920x1080 screen gives NewH = 1080 and NewW = 540.
                 Case 5 'Centré mode minimum en reduisant
-                    If desktopW < desktopH Then
+                    If ImageW < ImageH Then
                         NewH = Screen.PrimaryScreen.Bounds.Height
-                        NewW = CInt((NewH * desktopW) / desktopH)
+                        NewW = CInt((NewH * ImageW) / ImageH)
                     Else
                         NewW = Screen.PrimaryScreen.Bounds.Width
-                        NewH = CInt((NewW * desktopH) / desktopW)
+                        NewH = CInt((NewW * ImageH) / ImageW)
                     End If
                 Case Else
                     ' A picture wider than the screen ratio keeps the screen height and overflows
@@ -834,10 +834,10 @@ Module Mod_ZapBing
                     ' NewH = 1080 and NewW = 2160.
                     If PictureBoxRatio > ScreenRatio Then
                         NewH = Screen.PrimaryScreen.Bounds.Height
-                        NewW = CInt((NewH * desktopW) / desktopH)
+                        NewW = CInt((NewH * ImageW) / ImageH)
                     Else
                         NewW = Screen.PrimaryScreen.Bounds.Width
-                        NewH = CInt((NewW * desktopH) / desktopW)
+                        NewH = CInt((NewW * ImageH) / ImageW)
                     End If
             End Select
             Dim bmp1 As New Bitmap(Form6.PictureBox1.Image)
