@@ -78,11 +78,7 @@ Module Mod_ImageMagick
                 Form6.PictureBox1.Visible = False
                 Form6.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
                 Form6.PictureBox1.Image = Image.FromFile(FichierSource)
-                Dim largeur, hauteur As Integer
-                Dim retour As String
-                largeur = Form6.PictureBox1.Width
-                hauteur = Form6.PictureBox1.Height
-                retour = largeur & "x" & hauteur
+                Dim retour As String = Form6.PictureBox1.Width & "x" & Form6.PictureBox1.Height
                 Form6.PictureBox1.Image.Dispose()
                 Return retour
             Else
@@ -123,23 +119,20 @@ Module Mod_ImageMagick
             Form6.PictureBox1.Visible = False
             Form6.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
             Form6.PictureBox1.Image = Image.FromFile(FichierSource)
-            Dim largeur, hauteur As Integer
-            largeur = W
-            hauteur = H
             Dim ImageSource As Bitmap = New Bitmap(Form6.PictureBox1.Image)
-            Dim ImageDestination As Bitmap = New Bitmap(largeur, hauteur)
+            Dim ImageDestination As Bitmap = New Bitmap(W, H)
             Dim dessin As Graphics = Graphics.FromImage(ImageDestination)
             ' The image is stretched to exactly W x H with no regard for its aspect ratio; callers
             ' pass the proportional size.
-            dessin.DrawImage(ImageSource, 0, 0, largeur, hauteur)
+            dessin.DrawImage(ImageSource, 0, 0, W, H)
             dessin.Dispose()
             ImageSource.Dispose()
 
             Form6.PictureBox2.Left = 5
             Form6.PictureBox2.Top = 5
             Form6.PictureBox2.SizeMode = PictureBoxSizeMode.StretchImage
-            Form6.PictureBox2.Width = largeur
-            Form6.PictureBox2.Height = hauteur
+            Form6.PictureBox2.Width = W
+            Form6.PictureBox2.Height = H
             Form6.PictureBox2.Image = ImageDestination
             ' The output is always JPEG, whatever extension FichierDestination has.
             Form6.PictureBox2.Image.Save(FichierDestination, System.Drawing.Imaging.ImageFormat.Jpeg)

@@ -51,10 +51,7 @@ Module Mod_ZapBing
     ''' gives an empty string and returns False.
     ''' </summary>
     Public Function Extention_OK(ByVal ipath As String) As Boolean
-        Dim Extension As String
-        Extension = System.IO.Path.GetExtension(ipath)
-        Dim test2 As String = LCase(Extension)
-        Select Case test2
+        Select Case LCase(System.IO.Path.GetExtension(ipath))
             Case ".bmp"
                 Return True
             Case ".gif"
@@ -681,7 +678,6 @@ Module Mod_ZapBing
     'Image_Bing choix_wallpaper
     Public Sub SetWallpaper(ByVal New_Image_Bing As String, ByVal choix As Integer)
         Dim s_Pile, s_Bing, s_Bing_resize, s_Bing_temp2, s_JPG As String
-        Dim rnd As New Random()
         Try
             s_Bing_resize = My.Settings.Repertoire_Utilisateur_Temp + "Bing-resize.jpg"
             s_Bing_temp2 = My.Settings.Repertoire_Utilisateur_Temp + "Bing-temp.png"
@@ -1070,7 +1066,7 @@ Module Mod_ZapBing
             ReDim ran2(nb)
             ReDim t_rnd(nb)
             For i = 1 To nb
-                ran2(i) = CInt(i)
+                ran2(i) = i
             Next
             j = nb
             For i = 1 To nb
