@@ -238,17 +238,17 @@ Module Mod_ImageMagick
                 ' A 150 px margin is kept only when the room left still exceeds it; otherwise the
                 ' photo may touch the edges. For 1920 wide and a 540 px photo, X falls in 150 to
                 ' 1229 plus the offset. The upper bound of Next is exclusive.
-                If Int(desktopW - v_largeur_photo - W_deformed_border) > W_deformed_border Then
-                    Coordonee_x = "+" & (Int(ecart_X / 2) + force_random.Next(W_deformed_border, Int(desktopW - v_largeur_photo - W_deformed_border)))
+                If desktopW - v_largeur_photo - W_deformed_border > W_deformed_border Then
+                    Coordonee_x = "+" & (Int(ecart_X / 2) + force_random.Next(W_deformed_border, desktopW - v_largeur_photo - W_deformed_border))
                 Else
-                    Coordonee_x = "+" & (Int(ecart_X / 2) + force_random.Next(0, Int(desktopW - v_largeur_photo)))
+                    Coordonee_x = "+" & (Int(ecart_X / 2) + force_random.Next(0, desktopW - v_largeur_photo))
                 End If
-                If Int(desktopH - v_hauteur_photo - H_deformed_border) > H_deformed_border Then
+                If desktopH - v_hauteur_photo - H_deformed_border > H_deformed_border Then
                     ' + binds tighter than &, so the offset and the random value are summed before
                     ' the sign is prefixed.
-                    Coordonee_y = "+" & Int(ecart_Y / 2) + force_random.Next(W_deformed_border, Int(desktopH - v_hauteur_photo - H_deformed_border))
+                    Coordonee_y = "+" & Int(ecart_Y / 2) + force_random.Next(W_deformed_border, desktopH - v_hauteur_photo - H_deformed_border)
                 Else
-                    Coordonee_y = "+" & Int(ecart_Y / 2) + force_random.Next(0, Int(desktopH - v_hauteur_photo))
+                    Coordonee_y = "+" & Int(ecart_Y / 2) + force_random.Next(0, desktopH - v_hauteur_photo)
                 End If
                 ' The arguments are, in order, the overlay, the background and the output. The
                 ' +X+Y offsets are measured from the background's top-left corner.
@@ -325,103 +325,103 @@ Module Mod_ImageMagick
             ' random spots inside the margins.
             Select Case nb_pile
                 Case 0
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + W_deformed_border)
                     Else
                         Coordonee_x = "+" & W_deformed_border
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + H_deformed_border)
                     Else
                         Coordonee_y = "+" & H_deformed_border
                     End If
                 Case 1
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + desktopW - v_largeur_photo - W_deformed_border)
                     Else
-                        Coordonee_x = "+" & Int(desktopW - v_largeur_photo - W_deformed_border)
+                        Coordonee_x = "+" & (desktopW - v_largeur_photo - W_deformed_border)
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + H_deformed_border)
                     Else
                         Coordonee_y = "+" & H_deformed_border
                     End If
                 Case 2
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + desktopW - v_largeur_photo - W_deformed_border)
                     Else
-                        Coordonee_x = "+" & Int(desktopW - v_largeur_photo - W_deformed_border)
+                        Coordonee_x = "+" & (desktopW - v_largeur_photo - W_deformed_border)
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + desktopH - v_hauteur_photo - H_deformed_border)
                     Else
-                        Coordonee_y = "+" & Int(desktopH - v_hauteur_photo - H_deformed_border)
+                        Coordonee_y = "+" & (desktopH - v_hauteur_photo - H_deformed_border)
                     End If
                 Case 3
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + W_deformed_border)
                     Else
                         Coordonee_x = "+" & W_deformed_border
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + desktopH - v_hauteur_photo - H_deformed_border)
                     Else
-                        Coordonee_y = "+" & Int(desktopH - v_hauteur_photo - H_deformed_border)
+                        Coordonee_y = "+" & (desktopH - v_hauteur_photo - H_deformed_border)
                     End If
                 Case 4
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + (desktopW / 2) - (v_largeur_photo / 2))
                     Else
                         Coordonee_x = "+" & Int((desktopW / 2) - (v_largeur_photo / 2))
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + (desktopH / 2) - (v_hauteur_photo / 2))
                     Else
                         Coordonee_y = "+" & Int((desktopH / 2) - (v_hauteur_photo / 2))
                     End If
                 Case 5
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + desktopW - v_largeur_photo - W_deformed_border)
                     Else
-                        Coordonee_x = "+" & Int(desktopW - v_largeur_photo - W_deformed_border)
+                        Coordonee_x = "+" & (desktopW - v_largeur_photo - W_deformed_border)
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + (desktopH / 2) - (v_hauteur_photo / 2))
                     Else
                         Coordonee_y = "+" & Int((desktopH / 2) - (v_hauteur_photo / 2))
                     End If
                 Case 6
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + W_deformed_border)
                     Else
                         Coordonee_x = "+" & W_deformed_border
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + (desktopH / 2) - (v_hauteur_photo / 2))
                     Else
                         Coordonee_y = "+" & Int((desktopH / 2) - (v_hauteur_photo / 2))
                     End If
                 Case 7
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + (desktopW / 2) - (v_largeur_photo / 2))
                     Else
                         Coordonee_x = "+" & Int((desktopW / 2) - (v_largeur_photo / 2))
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + H_deformed_border)
                     Else
                         Coordonee_y = "+" & H_deformed_border
                     End If
                 Case 8
-                    If Int(v_largeur_Fond - desktopW) > 0 Then
+                    If v_largeur_Fond - desktopW > 0 Then
                         Coordonee_x = "+" & Int(ecart_X / 2 + (desktopW / 2) - (v_largeur_photo / 2))
                     Else
                         Coordonee_x = "+" & Int((desktopW / 2) - (v_largeur_photo / 2))
                     End If
-                    If Int(v_hauteur_Fond - desktopH) > 0 Then
+                    If v_hauteur_Fond - desktopH > 0 Then
                         Coordonee_y = "+" & Int(ecart_Y / 2 + desktopH - v_hauteur_photo - H_deformed_border)
                     Else
-                        Coordonee_y = "+" & Int(desktopH - v_hauteur_photo - H_deformed_border)
+                        Coordonee_y = "+" & (desktopH - v_hauteur_photo - H_deformed_border)
                     End If
                 Case Else
                     ' Random.Next throws when its lower bound exceeds its upper bound, which
