@@ -572,7 +572,7 @@ Module Mod_ImageMagick
 
     Public Sub scan_fichier_fonds(ByVal ipath As String, ByVal ext As String)
         Try
-            Dim vfichice As String
+            Dim vfichier As String
             Dim vsearch As SearchOption
 
             If Directory.Exists(ipath) = True Then
@@ -580,10 +580,10 @@ Module Mod_ImageMagick
                 If Directory.Exists(ipath) Then
                     ' Searches every subfolder. Each match grows the array by one and appends to
                     ' whatever is already there, so charger_Fond must reset NB_Fond first.
-                    For Each vfichice In Directory.GetFiles(ipath, ext, vsearch)
+                    For Each vfichier In Directory.GetFiles(ipath, ext, vsearch)
                         NB_Fond = NB_Fond + 1
                         ReDim Preserve Fond(NB_Fond)
-                        Fond(NB_Fond) = vfichice
+                        Fond(NB_Fond) = vfichier
                     Next
                 End If
             End If
